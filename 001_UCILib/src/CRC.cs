@@ -1,0 +1,52 @@
+using System.IO;
+
+namespace UCILib
+{
+    public abstract class CRC
+    {
+        /// <summary>
+        /// Calculates the CRC for a datastream. Must be big enough to store an entire file, as the file is loaded in whole.
+        /// </summary>
+        public static uint CalculateCRC(Stream stream)
+        {
+            if (Table == null)
+                GenerateTable(0x8001801B);
+            var buona = new byte[stream.Length];
+            stream.Read(buona, 0, (int)stream.Length);
+            uint checkSum = uint.MaxValue;
+            foreach (byte b in buona)
+                checkSum = Table[(checkSum ^ b) & 0xFF] ^ (checkSum >> 8);
+            return ~checkSum;
+        }
+        private static uint[] Table;
+
+        private static uint BitReverse(uint x, int n)
+        {
+            uint res = (uint)(1u << (n - 1));
+            uint inp = 0;
+            for (int i = 0; i < n; ++i)
+            {
+                if ((x & 1) > 0) inp |= res;
+                x >>= 1;
+                res >>= 1;
+            }
+            return inp;
+        }
+
+        private static void GenerateTable(uint poly)
+        {
+            Table = new uint[256];
+
+            for (uint i = 0; i < 256; ++i)
+            {
+                var val = BitReverse(i, 8) << 24;
+                for (uint j = 0; j < 8; ++j)
+                    if ((val & 0x80000000) != 0)
+                        val = (val << 1) ^ poly;
+                    else
+                        val <<= 1;
+                Table[i] = BitReverse(val, 32);
+            }
+        }
+    }
+}
