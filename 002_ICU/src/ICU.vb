@@ -47,7 +47,7 @@ Public Class UCI
     ''' is first used.
     ''' </summary>
     Public Shared ImageDef As New PrivateProfile(".\Images.txt")
-    Public Shared UTF8 As Text.Encoding = Text.Encoding.UTF8
+    Public Shared UTF8 As Encoding = Encoding.UTF8
     Public Shared UTF16 As Encoding = Encoding.GetEncoding("UTF-16")
     Public ImagePacks() As ImagePack
     Public Sub New(ByVal Filename As String)
