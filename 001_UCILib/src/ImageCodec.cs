@@ -82,22 +82,19 @@ namespace UCILib
         /// <summary>
         /// RLE16 encoding scheme for 16-bit RGB images with embedded under/overflow indicators
         /// </summary>
-        protected static unsafe void Encode_16_16(Stream stream, Bitmap img, short w, short h)
+        protected static void Encode_16_16(Stream stream, Bitmap img, short w, short h)
         {
             BinaryWriter bw = new BinaryWriter(stream);
-            var outBMP = PreProcessImage(img, w, h, PixelFormat.Format16bppRgb565);
+            var outBMP = PreProcessImage(img, w, h, PixelFormat.Format24bppRgb);
 
-            BitmapData bmd = outBMP.LockBits(new Rectangle(0, 0, w, h), ImageLockMode.ReadOnly, outBMP.PixelFormat);
-            ushort* imgptr = (ushort*)bmd.Scan0;
-
-            ushort symbol = *imgptr;
+            ushort symbol = (ushort)EncodeColor(outBMP.GetPixel(0, 0), 5, 6, 5);
             ushort count = 0;
 
             for (int row = 0; row < h; row++)
             {
                 for (int col = 0; col < w; col++)
                 {
-                    ushort pixel = imgptr[col];
+                    ushort pixel = (ushort)EncodeColor(outBMP.GetPixel(col, row), 5, 6, 5);
                     if (pixel != symbol || count == ushort.MaxValue)
                     {
                         bw.Write(symbol);
@@ -107,12 +104,8 @@ namespace UCILib
                     }
                     count++;
                 }
-
-                imgptr += bmd.Stride >> 1;
             }
             bw.Write(symbol);
-
-            outBMP.UnlockBits(bmd);
         }
         /// <summary>
         /// RLE16 decoding scheme for 16-bit RGB images with embedded under/overflow indicators
@@ -121,16 +114,16 @@ namespace UCILib
         {
             BinaryReader br = new BinaryReader(stream);
 
-            Bitmap outBMP = new Bitmap(w, h, PixelFormat.Format16bppRgb565);
+            Bitmap outBMP = new Bitmap(w, h, PixelFormat.Format24bppRgb);
             BitmapData bmd = outBMP.LockBits(new Rectangle(0, 0, w, h), ImageLockMode.WriteOnly, outBMP.PixelFormat);
 
             int totalPix = w * h;
             int offset = 0;
-            ushort* imgptr = (ushort*)bmd.Scan0;
+            byte* imgptr = (byte*)bmd.Scan0;
 
             while (totalPix > 0)
             {
-                ushort symbol = br.ReadUInt16();
+                Color symbol = DecodeColor(br.ReadUInt16(), 5, 6, 5);
                 int count = 0;
                 if (stream.Position < stream.Length)
                     count = br.ReadUInt16();
@@ -139,11 +132,14 @@ namespace UCILib
 
                 for (int i = 0; i < count; i++)
                 {
-                    *(imgptr + offset) = symbol;
-                    if (++offset >= w)
+                    imgptr[offset] = symbol.B;
+                    imgptr[offset + 1] = symbol.G;
+                    imgptr[offset + 2] = symbol.R;
+                    offset += 3;
+                    if (offset >= (3 * w))
                     {
                         offset = 0;
-                        imgptr += bmd.Stride >> 1;
+                        imgptr += bmd.Stride;
                     }
                 }
                 totalPix -= count;
@@ -239,18 +235,11 @@ namespace UCILib
         {
             BinaryWriter bw = new BinaryWriter(stream);
             var outBMP = PreProcessImage(img, w, h, PixelFormat.Format8bppIndexed);
-            Bitmap pal = new Bitmap(256, 1, PixelFormat.Format16bppRgb565);
-            for (int i = 0; i < 256; i++)
-            {
-                pal.SetPixel(i, 0,outBMP.Palette.Entries[i]);
-            }
-            var palmd = pal.LockBits(new Rectangle(0, 0, 256, 1), ImageLockMode.ReadOnly, pal.PixelFormat);
-            var pals = (ushort*)palmd.Scan0;
+            Color[] pal = outBMP.Palette.Entries;
             for (int i = 0; i < 256; i++) 
             {
-                bw.Write(pals[i]);
+                bw.Write((ushort)EncodeColor(pal[i], 5, 6, 5));
             }
-            pal.UnlockBits(palmd);
 
             BitmapData bmd = outBMP.LockBits(new Rectangle(0, 0, w, h), ImageLockMode.ReadOnly, outBMP.PixelFormat);
             byte* imgptr = (byte*)bmd.Scan0;
@@ -287,18 +276,10 @@ namespace UCILib
             BinaryReader br = new BinaryReader(stream);
 
             Bitmap outBMP = new Bitmap(w, h, PixelFormat.Format8bppIndexed);
-            Bitmap pal = new Bitmap(256, 1, PixelFormat.Format16bppRgb565);
-            var palmd = pal.LockBits(new Rectangle(0, 0, 256, 1), ImageLockMode.WriteOnly, pal.PixelFormat);
-            for (int i = 0; i < 256; i++)
-            {
-                var word = br.ReadUInt16();
-                *(((ushort*)(palmd.Scan0)) + i) = word;
-            }
-            pal.UnlockBits(palmd);
             var p = outBMP.Palette;
             for (int i = 0; i < 256; i++) 
             {
-                p.Entries[i] = pal.GetPixel(i, 0);
+                p.Entries[i] = DecodeColor(br.ReadUInt16(), 5, 6, 5);
             }
             outBMP.Palette = p;
             BitmapData bmd = outBMP.LockBits(new Rectangle(0, 0, w, h), ImageLockMode.WriteOnly, outBMP.PixelFormat);
@@ -455,9 +436,9 @@ namespace UCILib
             public Color Adjust(Color color, int magnitude) => Color.FromArgb(ChAdj(color.R, ErrR, magnitude), ChAdj(color.G, ErrG, magnitude), ChAdj(color.B, ErrB, magnitude));
             public unsafe void Adjust(byte* ptr, int magnitude)
             {
-                *(ptr + 0) = ChAdj(*(ptr + 0), ErrR, magnitude);
+                *(ptr + 0) = ChAdj(*(ptr + 0), ErrB, magnitude);
                 *(ptr + 1) = ChAdj(*(ptr + 1), ErrG, magnitude);
-                *(ptr + 2) = ChAdj(*(ptr + 2), ErrB, magnitude);
+                *(ptr + 2) = ChAdj(*(ptr + 2), ErrR, magnitude);
             }
 
             private byte ChAdj(int val, int adjust, int magnitude)
