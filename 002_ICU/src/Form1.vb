@@ -5,7 +5,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Shared 16x16 swatch. Each pack colour is drawn by clearing it to that colour and then
-    ''' storing it in ColorImg, so one bitmap serves every colour.
+    ''' storing a copy in ColorImg, as an image list may keep the bitmap it is given.
     ''' </summary>
     Dim dum As New Bitmap(16, 16)
     Dim gee As Graphics = Graphics.FromImage(dum)
@@ -250,7 +250,7 @@ Public Class Form1
             ThePack.ColorData(ColorIndex).Color = ColorDialog.Color
             ' The swatch is redrawn, then written back over the old image at the same index.
             gee.Clear(ThePack.ColorData(ColorIndex).Color)
-            ColorImg.Images(ColorIndex) = dum
+            ColorImg.Images(ColorIndex) = dum.Clone()
 
             'The below should act as a workaround for a .NET bug. 
             PackColors.Refresh()
@@ -294,7 +294,7 @@ Public Class Form1
                     UCI.ImageDef.SeekSection(ThePack.Name)
                     ID = UCI.ImageDef.GetString(ID, ID, "")
                     gee.Clear(ThePack.ColorData(i).Color)
-                    ColorImg.Images.Add(dum)
+                    ColorImg.Images.Add(dum.Clone())
                     PackColors.Items.Add(ID, i)
                 Next
             Case Else

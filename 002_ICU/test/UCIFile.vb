@@ -128,8 +128,16 @@ Friend Module UCIFile
         Return Bytes
     End Function
 
+    ''' <summary>
+    ''' A new file name, in a folder of its own: a file dialog there lists no images (Mono's dialog
+    ''' can deadlock when it is closed while making their thumbnails).
+    ''' </summary>
+    Public Function TempName(ByVal Extension As String) As String
+        Return Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName, "file" & Extension)
+    End Function
+
     Public Function WriteFile(ByVal Bytes() As Byte) As String
-        Dim Filename As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".UCI")
+        Dim Filename As String = TempName(".UCI")
         File.WriteAllBytes(Filename, Bytes)
         Return Filename
     End Function
