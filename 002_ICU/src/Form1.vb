@@ -14,6 +14,7 @@ Public Class Form1
     ''' Windows Forms and its common dialogs need a single-threaded apartment on the UI thread.
     ''' </summary>
     <STAThread()> Public Shared Sub Main()
+        AddHandler Application.ThreadException, Sub(sender, e) If New ThreadExceptionDialog(e.Exception).ShowDialog() = DialogResult.Abort Then Application.Exit()
         Application.Run(New Form1())
     End Sub
 

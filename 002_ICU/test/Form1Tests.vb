@@ -236,6 +236,48 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Runs the editor's Main on a thread of its own and clicks Edit UCI, as a user does, by
+    ''' posting the mouse's messages to the button; the file it opens is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub MainShowsARefusedFileInTheExceptionDialogAndGoesOn()
+        Dim Bytes() As Byte = Build()
+        Bytes(Bytes.Length - 12) = Bytes(Bytes.Length - 12) Xor 1
+        Dim Filename As String = WriteFile(Bytes), Shown As New List(Of String)
+        Dim Msg As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+        Dim Post As MethodInfo = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.NonPublic Or BindingFlags.Static, Nothing, {GetType(IntPtr), Msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Dim Editor As New Threading.Thread(
+            Sub()
+                Using Timer As New System.Windows.Forms.Timer With {.Interval = 50}
+                    AddHandler Timer.Tick,
+                        Sub()
+                            Dim Form As Form1 = Application.OpenForms.OfType(Of Form1).Single()
+                            Dim Dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                            If TypeOf Dialog Is ThreadExceptionDialog Then
+                                Shown.AddRange(Dialog.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                                Dialog.DialogResult = DialogResult.Ignore
+                            ElseIf Not IsNothing(Dialog) Then
+                                CType(Dialog.AcceptButton, Button).PerformClick()
+                            ElseIf Shown.Count > 0 Then
+                                Form.Close()
+                            ElseIf Form.Visible AndAlso Form.OpenFile.FileName <> Filename Then
+                                Form.OpenFile.FileName = Filename
+                                For Each Message As Integer In {&H201, &H202} 'Left button down and up, at (5, 5)
+                                    Post.Invoke(Nothing, {Form.EditUCI.Handle, [Enum].ToObject(Msg, Message), New IntPtr(1), New IntPtr(&H50005)})
+                                Next
+                            End If
+                        End Sub
+                    Timer.Start()
+                    Form1.Main()
+                End Using
+            End Sub)
+        Editor.SetApartmentState(Threading.ApartmentState.STA)
+        Editor.Start()
+        Assert.True(Editor.Join(30000))
+        Assert.Contains("Invalid CRC!", Shown)
+    End Sub
+
     <Fact>
     Public Sub RealizePathMakesFoldersThenSetsThenImages()
         Using Form As New Form1()
