@@ -5,14 +5,16 @@ namespace UCILib
     public abstract class CRC
     {
         /// <summary>
-        /// Calculates the CRC for a datastream. Must be big enough to store an entire file, as the file is loaded in whole.
+        /// Calculates the CRC for a datastream, from its position to its end. That part is loaded in whole, so it must fit in memory.
         /// </summary>
         public static uint CalculateCRC(Stream stream)
         {
             if (Table == null)
                 GenerateTable(0x8001801B);
-            var buona = new byte[stream.Length];
-            stream.Read(buona, 0, (int)stream.Length);
+            var buona = new byte[stream.Length - stream.Position];
+            int read = 0, n;
+            while (read < buona.Length && (n = stream.Read(buona, read, buona.Length - read)) > 0)
+                read += n;
             uint checkSum = uint.MaxValue;
             foreach (byte b in buona)
                 checkSum = Table[(checkSum ^ b) & 0xFF] ^ (checkSum >> 8);
@@ -35,7 +37,8 @@ namespace UCILib
 
         private static void GenerateTable(uint poly)
         {
-            Table = new uint[256];
+            // The table is filled before it is published, so another thread never reads it half made.
+            var table = new uint[256];
 
             for (uint i = 0; i < 256; ++i)
             {
@@ -45,8 +48,9 @@ namespace UCILib
                         val = (val << 1) ^ poly;
                     else
                         val <<= 1;
-                Table[i] = BitReverse(val, 32);
+                table[i] = BitReverse(val, 32);
             }
+            Table = table;
         }
     }
 }

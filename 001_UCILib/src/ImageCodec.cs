@@ -106,6 +106,7 @@ namespace UCILib
                 }
             }
             bw.Write(symbol);
+            if (outBMP != img) outBMP.Dispose();
         }
         /// <summary>
         /// RLE16 decoding scheme for 16-bit RGB images with embedded under/overflow indicators
@@ -182,6 +183,7 @@ namespace UCILib
             bw.Write(symbol.B);
             bw.Write(symbol.G);
             bw.Write(symbol.R);
+            if (outBMP != img) outBMP.Dispose();
         }
         /// <summary>
         /// RLE16 decoding scheme for 24-bit RGB images
@@ -238,7 +240,7 @@ namespace UCILib
             Color[] pal = outBMP.Palette.Entries;
             for (int i = 0; i < 256; i++) 
             {
-                bw.Write((ushort)EncodeColor(pal[i], 5, 6, 5));
+                bw.Write((ushort)(i < pal.Length ? EncodeColor(pal[i], 5, 6, 5) : 0));
             }
 
             BitmapData bmd = outBMP.LockBits(new Rectangle(0, 0, w, h), ImageLockMode.ReadOnly, outBMP.PixelFormat);
@@ -267,6 +269,7 @@ namespace UCILib
             bw.Write(symbol);
 
             outBMP.UnlockBits(bmd);
+            if (outBMP != img) outBMP.Dispose();
         }
         /// <summary>
         /// RLE8 decoding scheme for indexed (palettized) images
@@ -344,9 +347,14 @@ namespace UCILib
 
                 ga.DrawImage(img, new Rectangle((width - imgw) >> 1, (height - imgh) >> 1, imgw, imgh), 0, 0, img.Size.Width, img.Size.Height, GraphicsUnit.Pixel, ia);
                 ga.Flush();
+                ga.Dispose();
 
                 if (format == PixelFormat.Format8bppIndexed)
-                    outBMP = ConvertToIndexed(outBMP);
+                {
+                    var rgbBMP = outBMP;
+                    outBMP = ConvertToIndexed(rgbBMP);
+                    rgbBMP.Dispose();
+                }
             }
             else
             {
@@ -391,6 +399,7 @@ namespace UCILib
             }
 
             rgbBMP.UnlockBits(oldmd);
+            rgbBMP.Dispose();
             outBMP.UnlockBits(newmd);
 
             return outBMP;

@@ -69,6 +69,21 @@ namespace UCILib.Tests
         }
 
         [Fact]
+        public void AnIndexedImageWithAShortPaletteIsStoredWithItsColours()
+        {
+            var img = new Bitmap(2, 1, PixelFormat.Format8bppIndexed);
+            img.Palette = new Bitmap(1, 1, PixelFormat.Format1bppIndexed).Palette;
+            var bmd = img.LockBits(new Rectangle(0, 0, 2, 1), ImageLockMode.WriteOnly, img.PixelFormat);
+            System.Runtime.InteropServices.Marshal.WriteByte(bmd.Scan0, 1, 1);
+            img.UnlockBits(bmd);
+
+            var decoded = Encoded(ImageCodec.ic8bRLE8, img, 2, 1, out _);
+
+            Assert.Equal(Color.Black.ToArgb(), decoded.GetPixel(0, 0).ToArgb());
+            Assert.Equal(Color.White.ToArgb(), decoded.GetPixel(1, 0).ToArgb());
+        }
+
+        [Fact]
         public void ConvertToIndexedKeepsTheMeanColourOfAUniformImage()
         {
             var img = new Bitmap(32, 32, PixelFormat.Format24bppRgb);
