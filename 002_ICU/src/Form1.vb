@@ -149,7 +149,7 @@ Public Class Form1
     Private Sub ImportPrevBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportPrevBtn.Click
         If OpenImage.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim NewImg As New Bitmap(OpenImage.FileName)
-            PreviewBox.Image.Dispose()
+            If Not IsNothing(PreviewBox.Image) Then PreviewBox.Image.Dispose()
             PreviewBox.Image = Nothing
             MyUCI.PreviewImage = NewImg
             NewImg.Dispose()
@@ -284,7 +284,7 @@ Public Class Form1
                 Dim ThePack As UCI.ImagePack = e.Node.Tag
                 ' The type is shown as four hex digits, e.g. 26 -> "001A".
                 PackName.Text = "Name: " & ThePack.Name & " (" & ThePack.Type.ToString("X4") & ")"
-                PackImageNum.Text = "Images contained: " & ThePack.Images.Length.ToString()
+                PackImageNum.Text = "Images contained: " & If(IsNothing(ThePack.Images), 0, ThePack.Images.Length).ToString()
                 PackTime.Text = "Total decoding time: " & ThePack.ParseTime & " ms"
                 PackColors.Items.Clear()
                 ColorImg.Images.Clear()
@@ -304,6 +304,11 @@ Public Class Form1
                 PackInspector.Hide()
         End Select
     End Sub
+
+    ''' <summary>
+    ''' The last scaled copy that RefreshImage made, disposed when the next one replaces it.
+    ''' </summary>
+    Private Thumbnail As Image
 
     Private Sub RefreshImage()
         Dim SelectedNode As TreeNode = ImageTree.SelectedNode
@@ -338,7 +343,9 @@ Public Class Form1
                     Width = ImageBox.Width - 4
                     Height = Width / Scale
                 End If
-                ImageBox.Image = Image.Image.GetThumbnailImage(Width, Height, Nothing, Nothing)
+                If Not IsNothing(Thumbnail) Then Thumbnail.Dispose()
+                Thumbnail = Image.Image.GetThumbnailImage(Width, Height, Nothing, Nothing)
+                ImageBox.Image = Thumbnail
             Else
                 ImageBox.Image = Image.Image
             End If
@@ -367,6 +374,8 @@ Public Class Form1
             MaxX += Img.Size.Width
         Next
 
+        MyG.Dispose()
+        If Not IsNothing(SetImage.Image) Then SetImage.Image.Dispose()
         SetImage.Image = MyBmp
     End Sub
 
@@ -387,6 +396,8 @@ Public Class Form1
             MaxX += Img.Size.Width
         Next
 
+        MyG.Dispose()
+        If Not IsNothing(SetImage.Image) Then SetImage.Image.Dispose()
         SetImage.Image = MyBmp
     End Sub
 

@@ -26,11 +26,12 @@ Public Class UCI
             ' The previous image is disposed and its stream closed first, because each image
             ' keeps its stream open.
             If Not IsNothing(pPreviewImage) Then pPreviewImage.Dispose()
-            PreviewStream.Close()
+            If Not IsNothing(PreviewStream) Then PreviewStream.Close()
             PreviewStream = New MemoryStream
             ' The cover is always re-encoded as JPEG, and Save writes this stream as the APIC
             ' frame.
             value.Save(PreviewStream, System.Drawing.Imaging.ImageFormat.Jpeg)
+            PreviewStream.Position = 0
             pPreviewImage = Image.FromStream(PreviewStream)
         End Set
     End Property
@@ -55,122 +56,128 @@ Public Class UCI
         Dim stream As New SplitStream(File.OpenRead(Filename))
         Dim br As New BinaryReader(stream)
         Dim Length As Integer = stream.Length
-        'Verify header
-        If FromUTF8(br.ReadBytes(4)) <> "EUCI" Then
-            Throw New Exception("Not a valid UCI file!")
-        End If
-        'Read basic header
-        br.Read(Version, 0, 4)
-        Created = FromUnix(br.ReadInt64())
-        Modified = FromUnix(br.ReadInt64())
-        'Read XL header
-        Dim CheckLength As Integer = br.ReadInt32()
-        ' Zero is accepted as well as the exact file length, and Save always writes zero here.
-        If CheckLength <> 0 And CheckLength <> Length Then
-            Throw New UnexpectedValueException(CheckLength, br.BaseStream.Position - 4)
-        End If
-        Dim XL_Size As Integer = br.ReadInt32()
-        Model = FromUTF8(br.ReadBytes(32))
-        ID = FromUTF8(br.ReadBytes(32))
-        'Look for XL data
-        Dim FrameID As String
-        Dim FrameSize, FrameFlags As Integer
-        Dim Text As String
-        While stream.Position < XL_Size
-            FrameID = FromUTF8(br.ReadBytes(4)) 'ID3v2 frame
-            FrameSize = br.ReadInt32()
-            FrameFlags = br.ReadInt16()
-            ' The size is checked after the 10-byte header against what is left of the XL
-            ' area, so a frame body never reads into the SU data.
-            If FrameSize < 0 Or FrameSize > XL_Size - stream.Position Then
-                Throw New Exception(FrameID & ": Invalid ID3 frame size!")
+        Try
+            'Verify header
+            If FromUTF8(br.ReadBytes(4)) <> "EUCI" Then
+                Throw New Exception("Not a valid UCI file!")
             End If
-            Select Case FrameID
-                Case "APIC"
-                    ' Image.FromStream needs its stream open for the image's lifetime, so the
-                    ' clone is kept in PreviewStream, which is also what Save writes back.
-                    PreviewStream = stream.Clone(stream.Position, FrameSize)
-                    pPreviewImage = Image.FromStream(PreviewStream)
-                    ' The clone does not advance the main stream, so the frame body is skipped
-                    ' here.
-                    stream.Seek(FrameSize, SeekOrigin.Current)
-                Case "TAUT", "TCOM", "TTAG"
-                    Text = FromUTF16(br.ReadBytes(FrameSize))
-                    Select Case FrameID
-                        Case "TAUT" : Author = Text
-                        Case "TCOM" : Comments = Text
-                        Case "TTAG" : Tags = Text
-                    End Select
-                Case Else
-                    ' Any other frame ID rejects the whole file. A new frame type needs a case
-                    ' here and a WriteFrame call in Save.
-                    Throw New Exception(FrameID & ": Unknown ID3 frame!")
-            End Select
-        End While
-        'Found the SU data
-        If stream.Position <> XL_Size Then Throw New Exception("ID3 data intrusion")
-        If br.ReadInt32() <> 201413971 Then 'SU signature
-            Throw New Exception("Invalid SU data signature")
-        ElseIf br.ReadInt32 <> 1 Or br.ReadInt16() <> 0 Then
-            Throw New Exception("Unsupported SU data")
-        End If
-        Dim CRC_value As Long = br.ReadInt64()
-        CheckLength = br.ReadInt32()
-        If CheckLength <> 0 And CheckLength <> Length Then
-            Throw New UnexpectedValueException(CheckLength, br.BaseStream.Position - 4)
-        End If
-        Dim SU_Header_size As Integer = br.ReadInt32()
-        If SU_Header_size <> 62 Then Throw New Exception("Invalid SU header size")
-        Dim SU_Data_size As Integer = br.ReadInt32()
-        If SU_Data_size <> Length - XL_Size - 8 Then Throw New Exception("Invalid SU data size")
-        ' Or evaluates all four reads, so exactly 32 bytes are consumed and the CRC range
-        ' starts at XL_Size + 62, the same offset Save uses for SU_Pt.
-        If br.ReadInt64() <> 0 Or br.ReadInt64() <> 0 Or br.ReadInt64() <> 0 Or br.ReadInt64() <> 0 Then Throw New Exception("Junk in SU data trunk")
-        'Check CRC
-        Dim CRC_stream As SplitStream = stream.Split(stream.Position, Length - stream.Position)
-        Dim CalcCRC As Long = Convert.ToInt64(CRC.CalculateCRC(CRC_stream))
-        If CRC_value <> CalcCRC Then
-            Throw New Exception("Invalid CRC!")
-        End If
-        'Read UCI data
-        stream.Position = XL_Size + SU_Header_size
-        If FromUTF8(br.ReadBytes(32)) <> "UCI V0.2" Then
-            Throw New Exception("Unsupported UCI version!")
-        ElseIf Model <> FromUTF8(br.ReadBytes(32)) Then
-            Throw New Exception("Model mismatch")
-        End If
-        Dim UCI_Size As Integer = Length - XL_Size - SU_Header_size - 8
-        If br.ReadInt32() <> UCI_Size Then
-            Throw New Exception("Invalid UCI data size")
-        ElseIf br.ReadInt32() <> 0 Then
-            Throw New Exception("Unsupported UCI data")
-        End If
-        Dim PackCount As Long = br.ReadInt32()
-        ' Each pack needs a 4-byte address, so the count is capped by the remaining bytes
-        ' before anything is allocated.
-        If PackCount < 0 Or PackCount > (Length - stream.Position) \ 4 Then
-            Throw New Exception("Invalid image pack count")
-        End If
-        ReDim ImagePacks(PackCount - 1)
-        Dim LastAddr((PackCount)) As Integer
-        ' This sentinel lets the last pack's length be computed. It sits 8 bytes short of the
-        ' file end, which leaves out the trailer Save writes after the packs.
-        LastAddr(PackCount) = SU_Data_size
-        For n As Integer = 0 To PackCount - 1
-            LastAddr(n) = br.ReadInt32()
-        Next
-        For n As Integer = 0 To PackCount - 1
-            ' Addresses must be non-negative and non-decreasing, and the sentinel bounds the
-            ' last one, so every split lies inside the SU data.
-            If LastAddr(n) < 0 Or LastAddr(n) > LastAddr(n + 1) Then
-                Throw New Exception("Invalid image pack address")
+            'Read basic header
+            br.Read(Version, 0, 4)
+            Created = FromUnix(br.ReadInt64())
+            Modified = FromUnix(br.ReadInt64())
+            'Read XL header
+            Dim CheckLength As Integer = br.ReadInt32()
+            ' Zero is accepted as well as the exact file length, and Save always writes zero here.
+            If CheckLength <> 0 And CheckLength <> Length Then
+                Throw New UnexpectedValueException(CheckLength, br.BaseStream.Position - 4)
             End If
-        Next
-        'Split and parse data packs
-        stream.Seek(SU_Data_size + XL_Size, SeekOrigin.Begin)
-        For n As Integer = 0 To PackCount - 1
-            ImagePacks(n) = New ImagePack(stream.Split(LastAddr(n) + XL_Size, LastAddr(n + 1) - LastAddr(n)))
-        Next
+            Dim XL_Size As Integer = br.ReadInt32()
+            Model = FromUTF8(br.ReadBytes(32))
+            ID = FromUTF8(br.ReadBytes(32))
+            'Look for XL data
+            Dim FrameID As String
+            Dim FrameSize, FrameFlags As Integer
+            Dim Text As String
+            While stream.Position < XL_Size
+                FrameID = FromUTF8(br.ReadBytes(4)) 'ID3v2 frame
+                FrameSize = br.ReadInt32()
+                FrameFlags = br.ReadInt16()
+                ' The size is checked after the 10-byte header against what is left of the XL
+                ' area, so a frame body never reads into the SU data.
+                If FrameSize < 0 Or FrameSize > XL_Size - stream.Position Then
+                    Throw New Exception(FrameID & ": Invalid ID3 frame size!")
+                End If
+                Select Case FrameID
+                    Case "APIC"
+                        ' Image.FromStream needs its stream open for the image's lifetime, so the
+                        ' clone is kept in PreviewStream, which is also what Save writes back.
+                        PreviewStream = stream.Clone(stream.Position, FrameSize)
+                        pPreviewImage = Image.FromStream(PreviewStream)
+                        ' The clone does not advance the main stream, so the frame body is skipped
+                        ' here.
+                        stream.Seek(FrameSize, SeekOrigin.Current)
+                    Case "TAUT", "TCOM", "TTAG"
+                        Text = FromUTF16(br.ReadBytes(FrameSize))
+                        Select Case FrameID
+                            Case "TAUT" : Author = Text
+                            Case "TCOM" : Comments = Text
+                            Case "TTAG" : Tags = Text
+                        End Select
+                    Case Else
+                        ' Any other frame ID rejects the whole file. A new frame type needs a case
+                        ' here and a WriteFrame call in Save.
+                        Throw New Exception(FrameID & ": Unknown ID3 frame!")
+                End Select
+            End While
+            'Found the SU data
+            If stream.Position <> XL_Size Then Throw New Exception("ID3 data intrusion")
+            If br.ReadInt32() <> 201413971 Then 'SU signature
+                Throw New Exception("Invalid SU data signature")
+            ElseIf br.ReadInt32 <> 1 Or br.ReadInt16() <> 0 Then
+                Throw New Exception("Unsupported SU data")
+            End If
+            Dim CRC_value As Long = br.ReadInt64()
+            CheckLength = br.ReadInt32()
+            If CheckLength <> 0 And CheckLength <> Length Then
+                Throw New UnexpectedValueException(CheckLength, br.BaseStream.Position - 4)
+            End If
+            Dim SU_Header_size As Integer = br.ReadInt32()
+            If SU_Header_size <> 62 Then Throw New Exception("Invalid SU header size")
+            Dim SU_Data_size As Integer = br.ReadInt32()
+            If SU_Data_size <> Length - XL_Size - 8 Then Throw New Exception("Invalid SU data size")
+            ' Or evaluates all four reads, so exactly 32 bytes are consumed and the CRC range
+            ' starts at XL_Size + 62, the same offset Save uses for SU_Pt.
+            If br.ReadInt64() <> 0 Or br.ReadInt64() <> 0 Or br.ReadInt64() <> 0 Or br.ReadInt64() <> 0 Then Throw New Exception("Junk in SU data trunk")
+            'Check CRC
+            Dim CRC_stream As SplitStream = stream.Split(stream.Position, Length - stream.Position)
+            Dim CalcCRC As Long = Convert.ToInt64(CRC.CalculateCRC(CRC_stream))
+            If CRC_value <> CalcCRC Then
+                Throw New Exception("Invalid CRC!")
+            End If
+            'Read UCI data
+            stream.Position = XL_Size + SU_Header_size
+            If FromUTF8(br.ReadBytes(32)) <> "UCI V0.2" Then
+                Throw New Exception("Unsupported UCI version!")
+            ElseIf Model <> FromUTF8(br.ReadBytes(32)) Then
+                Throw New Exception("Model mismatch")
+            End If
+            Dim UCI_Size As Integer = Length - XL_Size - SU_Header_size - 8
+            If br.ReadInt32() <> UCI_Size Then
+                Throw New Exception("Invalid UCI data size")
+            ElseIf br.ReadInt32() <> 0 Then
+                Throw New Exception("Unsupported UCI data")
+            End If
+            Dim PackCount As Long = br.ReadInt32()
+            ' Each pack needs a 4-byte address, so the count is capped by the remaining bytes
+            ' before anything is allocated.
+            If PackCount < 0 Or PackCount > (Length - stream.Position) \ 4 Then
+                Throw New Exception("Invalid image pack count")
+            End If
+            ReDim ImagePacks(PackCount - 1)
+            Dim LastAddr((PackCount)) As Integer
+            ' This sentinel lets the last pack's length be computed. It sits 8 bytes short of the
+            ' file end, which leaves out the trailer Save writes after the packs.
+            LastAddr(PackCount) = SU_Data_size
+            For n As Integer = 0 To PackCount - 1
+                LastAddr(n) = br.ReadInt32()
+            Next
+            For n As Integer = 0 To PackCount - 1
+                ' Addresses must be non-negative and non-decreasing, and the sentinel bounds the
+                ' last one, so every split lies inside the SU data.
+                If LastAddr(n) < 0 Or LastAddr(n) > LastAddr(n + 1) Then
+                    Throw New Exception("Invalid image pack address")
+                End If
+            Next
+            'Split and parse data packs
+            stream.Seek(SU_Data_size + XL_Size, SeekOrigin.Begin)
+            For n As Integer = 0 To PackCount - 1
+                ImagePacks(n) = New ImagePack(stream.Split(LastAddr(n) + XL_Size, LastAddr(n + 1) - LastAddr(n)))
+            Next
+        Catch
+            ' A refused file is closed before the error goes on.
+            br.Close()
+            Throw
+        End Try
         'Clean up
         br.Close()
     End Sub
@@ -197,14 +204,17 @@ Public Class UCI
         bw.Write(ToUTF8(Model, 32))
         bw.Write(ToUTF8(ID, 32))
         'Write cover art
-        bw.Write(ToUTF8("APIC", -1))
-        bw.Write(CInt(PreviewStream.Length))
-        bw.Write(CShort(0))
-        stream.Merge(PreviewStream)
+        ' A cover or text that the file did not have is left out, as it was.
+        If Not IsNothing(PreviewStream) Then
+            bw.Write(ToUTF8("APIC", -1))
+            bw.Write(CInt(PreviewStream.Length))
+            bw.Write(CShort(0))
+            stream.Merge(PreviewStream)
+        End If
         'Write ID3v2 stuff
-        WriteFrame(bw, "TAUT", ToUTF16(Author))
-        WriteFrame(bw, "TCOM", ToUTF16(Comments))
-        WriteFrame(bw, "TTAG", ToUTF16(Tags))
+        If Not IsNothing(Author) Then WriteFrame(bw, "TAUT", ToUTF16(Author))
+        If Not IsNothing(Comments) Then WriteFrame(bw, "TCOM", ToUTF16(Comments))
+        If Not IsNothing(Tags) Then WriteFrame(bw, "TTAG", ToUTF16(Tags))
         'Write SU signature
         Dim XL_Sz As Integer = stream.Position
         stream.Position = XL_Sz_Ptr

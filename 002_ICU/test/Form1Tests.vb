@@ -143,6 +143,13 @@ Public Class Form1Tests
             Assert.Equal(New Size(5, 3), Cover.Size)
             Assert.Equal(ImageFormat.Jpeg.Guid, Cover.RawFormat.Guid)
         End Using
+        Filename = WriteFile(Build(Cover:=False))
+        Using Form As Form1 = Opened(Filename)
+            Form.OpenImage.FileName = ImageFile(5, 3, Color.Red)
+            Answered(Form, "ImportPrevBtn_Click")
+            Click(Form, "SaveBtn_Click")
+            Assert.Equal(New Size(5, 3), New UCI(Filename).PreviewImage.Size)
+        End Using
     End Sub
 
     <Fact>

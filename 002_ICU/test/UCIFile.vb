@@ -74,7 +74,8 @@ Friend Module UCIFile
     End Function
 
     Public Function Build(Optional ByVal Packs()() As Byte = Nothing, Optional ByVal Author As String = Author,
-                          Optional ByVal Comments As String = Comments, Optional ByVal Tags As String = Tags) As Byte()
+                          Optional ByVal Comments As String = Comments, Optional ByVal Tags As String = Tags,
+                          Optional ByVal Cover As Boolean = True) As Byte()
         If IsNothing(Packs) Then Packs = {Pack()}
         Dim ms As New MemoryStream, bw As New BinaryWriter(ms)
         bw.Write(Encoding.ASCII.GetBytes("EUCI"))
@@ -85,13 +86,14 @@ Friend Module UCIFile
         bw.Write(0) 'XL size, patched below
         bw.Write(Padded("YP-P2", 32))
         bw.Write(Padded("Skin ID", 32))
-        Dim Cover As New MemoryStream
+        Dim Jpeg As New MemoryStream
         Dim Bmp As New Bitmap(8, 6)
-        Bmp.Save(Cover, Imaging.ImageFormat.Jpeg)
-        Frame(bw, "APIC", Cover.ToArray())
-        Frame(bw, "TAUT", Encoding.Unicode.GetBytes(Author))
-        Frame(bw, "TCOM", Encoding.Unicode.GetBytes(Comments))
-        Frame(bw, "TTAG", Encoding.Unicode.GetBytes(Tags))
+        Bmp.Save(Jpeg, Imaging.ImageFormat.Jpeg)
+        'A frame is left out where Cover is False or its text is Nothing
+        If Cover Then Frame(bw, "APIC", Jpeg.ToArray())
+        If Not IsNothing(Author) Then Frame(bw, "TAUT", Encoding.Unicode.GetBytes(Author))
+        If Not IsNothing(Comments) Then Frame(bw, "TCOM", Encoding.Unicode.GetBytes(Comments))
+        If Not IsNothing(Tags) Then Frame(bw, "TTAG", Encoding.Unicode.GetBytes(Tags))
         Dim XL As Integer = ms.Position
         'SU header: signature, version, CRC, length, header size, data size, 32 zero bytes
         bw.Write(201413971) : bw.Write(1) : bw.Write(CShort(0)) : bw.Write(0L) : bw.Write(0) : bw.Write(62)

@@ -57,6 +57,15 @@ Public Class UCITests
     End Sub
 
     <Fact>
+    Public Sub SavesAFileWithoutCoverOrTextsUnchanged()
+        Dim Bytes() As Byte = Build(Author:=Nothing, Comments:=Nothing, Tags:=Nothing, Cover:=False)
+        Dim Saved As String = TempName(".UCI")
+        Dim Skin As New UCI(WriteFile(Bytes))
+        Skin.Save(Saved)
+        Assert.Equal(Bytes, File.ReadAllBytes(Saved))
+    End Sub
+
+    <Fact>
     Public Sub Color16IsRGB565BothWays()
         Dim C As New UCI.Color16(0)
         C.Color = Color.FromArgb(200, 100, 50)
