@@ -11,12 +11,12 @@ namespace UCILib
         {
             if (Table == null)
                 GenerateTable(0x8001801B);
-            var buona = new byte[stream.Length - stream.Position];
+            var buffer = new byte[stream.Length - stream.Position];
             int read = 0, n;
-            while (read < buona.Length && (n = stream.Read(buona, read, buona.Length - read)) > 0)
+            while (read < buffer.Length && (n = stream.Read(buffer, read, buffer.Length - read)) > 0)
                 read += n;
             uint checkSum = uint.MaxValue;
-            foreach (byte b in buona)
+            foreach (byte b in buffer)
                 checkSum = Table[(checkSum ^ b) & 0xFF] ^ (checkSum >> 8);
             return ~checkSum;
         }
@@ -24,15 +24,15 @@ namespace UCILib
 
         private static uint BitReverse(uint x, int n)
         {
-            uint res = (uint)(1u << (n - 1));
-            uint inp = 0;
+            uint bit = 1u << (n - 1);
+            uint result = 0;
             for (int i = 0; i < n; ++i)
             {
-                if ((x & 1) > 0) inp |= res;
+                if ((x & 1) > 0) result |= bit;
                 x >>= 1;
-                res >>= 1;
+                bit >>= 1;
             }
-            return inp;
+            return result;
         }
 
         private static void GenerateTable(uint poly)

@@ -197,13 +197,13 @@ namespace UCILib
 
             int totalPix = w * h;
             int offset = 0;
-            byte[] rgba = new byte[3];
+            byte[] bgr = new byte[3];
             byte* imgptr = (byte*)bmd.Scan0;
             if (imgptr == null) throw new Exception("Error creating decoded image!");
 
             while (totalPix > 0)
             {
-                br.Read(rgba, 0, 3);
+                br.Read(bgr, 0, 3);
                 int count = 0;
                 if (stream.Position < stream.Length)
                     count = br.ReadUInt16();
@@ -213,9 +213,9 @@ namespace UCILib
 
                 for (int i = 0; i < count; i++)
                 {
-                    imgptr[offset] = rgba[0];
-                    imgptr[offset + 1] = rgba[1];
-                    imgptr[offset + 2] = rgba[2];
+                    imgptr[offset] = bgr[0];
+                    imgptr[offset + 1] = bgr[1];
+                    imgptr[offset + 2] = bgr[2];
                     offset += 3;
                     if (offset >= (3 * w))
                     {
@@ -333,7 +333,7 @@ namespace UCILib
                 if (imgw > width || imgh > height)
                 {
                     double aspectRatio = (double)imgw / imgh;
-                    if (aspectRatio > (double)width / (double)height)
+                    if (aspectRatio > (double)width / height)
                     {
                         imgw = width;
                         imgh = (int)(imgw / aspectRatio);
