@@ -7,8 +7,8 @@ Public Class Form1
     ''' Shared 16x16 swatch. Each pack colour is drawn by clearing it to that colour and then
     ''' storing a copy in ColorImg, as an image list may keep the bitmap it is given.
     ''' </summary>
-    Dim dum As New Bitmap(16, 16)
-    Dim gee As Graphics = Graphics.FromImage(dum)
+    Dim Swatch As New Bitmap(16, 16)
+    Dim SwatchGraphics As Graphics = Graphics.FromImage(Swatch)
 
     ''' <summary>
     ''' Windows Forms and its common dialogs need a single-threaded apartment on the UI thread.
@@ -76,7 +76,7 @@ Public Class Form1
             ' for this pack.
             UCI.ImageDef.SeekSection(Pack.Name)
             TN = ImageTree.Nodes.Add(Pack.Name)
-            TN.ImageIndex = 0
+            TN.ImageIndex = NodeType.Pack
             TN.Tag = Pack
             ' A pack with no image array is flagged in its label and gets no child nodes.
             If IsNothing(Pack.Images) Then
@@ -250,8 +250,8 @@ Public Class Form1
         If ColorDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ThePack.ColorData(ColorIndex).Color = ColorDialog.Color
             ' The swatch is redrawn, then written back over the old image at the same index.
-            gee.Clear(ThePack.ColorData(ColorIndex).Color)
-            ColorImg.Images(ColorIndex) = dum.Clone()
+            SwatchGraphics.Clear(ThePack.ColorData(ColorIndex).Color)
+            ColorImg.Images(ColorIndex) = Swatch.Clone()
 
             'The below should act as a workaround for a .NET bug. 
             PackColors.Refresh()
@@ -294,8 +294,8 @@ Public Class Form1
                     Dim ID As String = "color" & i.ToString("00")
                     UCI.ImageDef.SeekSection(ThePack.Name)
                     ID = UCI.ImageDef.GetString(ID, ID, "")
-                    gee.Clear(ThePack.ColorData(i).Color)
-                    ColorImg.Images.Add(dum.Clone())
+                    SwatchGraphics.Clear(ThePack.ColorData(i).Color)
+                    ColorImg.Images.Add(Swatch.Clone())
                     PackColors.Items.Add(ID, i)
                 Next
             Case Else
@@ -326,7 +326,7 @@ Public Class Form1
                 ImageFormat.Enabled = False
                 ImageFormat.Text = "(Unknown)"
             End If
-            ImageSize.Text = "Size: " & CType(Image.Width, Integer) & " x " & CType(Image.Height, Integer) & " (" & Image.Length & " bytes)"
+            ImageSize.Text = "Size: " & Image.Width & " x " & Image.Height & " (" & Image.Length & " bytes)"
             ' The 4 pixels allow for the box's 3D border. Only images larger than the box are
             ' scaled, keeping their aspect ratio. Example: box 208x364 gives 204x360; an image
             ' 400x200 has Scale 2.0, and 204/360 < 2, so it is shown at 204x102.
@@ -363,8 +363,8 @@ Public Class Form1
         ' sorted. A new row starts when the height differs from the current row or the next image
         ' would pass the right edge. Example, 204 wide: 100x32, 100x32 and 50x32 land at (0,0),
         ' (100,0) and (0,32). Anything past the bitmap is clipped.
-        For Each Image As TreeNode In TheSet.Nodes
-            Dim Img As Image = Image.Tag.Image
+        For Each Node As TreeNode In TheSet.Nodes
+            Dim Img As Image = Node.Tag.Image
             If Img.Size.Height <> Height Or MaxX + Img.Size.Width > MyBmp.Width Then
                 MaxX = 0
                 MaxY += Height
@@ -384,9 +384,9 @@ Public Class Form1
         Dim MyG As Graphics = Graphics.FromImage(MyBmp)
         Dim Height, MaxX, MaxY As Integer
 
-        For Each Image As TreeNode In TheFolder.Nodes
+        For Each Node As TreeNode In TheFolder.Nodes
             ' Each child folder or set is shown by its first leaf.
-            Dim Img As Image = GetRepresentative(Image).Tag.Image
+            Dim Img As Image = GetRepresentative(Node).Tag.Image
             If Img.Size.Height <> Height Or MaxX + Img.Size.Width > MyBmp.Width Then
                 MaxX = 0
                 MaxY += Height
@@ -405,11 +405,11 @@ Public Class Form1
     ''' Follows FirstNode down to a leaf. In a sorted tree that is the alphabetically first
     ''' descendant.
     ''' </summary>
-    Private Function GetRepresentative(ByVal [Of] As TreeNode) As TreeNode
-        If IsNothing([Of].FirstNode) Then
-            Return [Of]
+    Private Function GetRepresentative(ByVal Node As TreeNode) As TreeNode
+        If IsNothing(Node.FirstNode) Then
+            Return Node
         Else
-            Return GetRepresentative([Of].FirstNode)
+            Return GetRepresentative(Node.FirstNode)
         End If
     End Function
 

@@ -3,7 +3,6 @@ Option Explicit On
 Imports System.Drawing
 Imports System.Text
 Imports System.IO
-Imports UCILib.Image
 Imports UCILib
 Imports System.Math
 Imports Microsoft.VisualBasic
@@ -154,24 +153,24 @@ Public Class UCI
                 Throw New Exception("Invalid image pack count")
             End If
             ReDim ImagePacks(PackCount - 1)
-            Dim LastAddr((PackCount)) As Integer
+            Dim PackAddr(PackCount) As Integer
             ' This sentinel lets the last pack's length be computed. It sits 8 bytes short of the
             ' file end, which leaves out the trailer Save writes after the packs.
-            LastAddr(PackCount) = SU_Data_size
+            PackAddr(PackCount) = SU_Data_size
             For n As Integer = 0 To PackCount - 1
-                LastAddr(n) = br.ReadInt32()
+                PackAddr(n) = br.ReadInt32()
             Next
             For n As Integer = 0 To PackCount - 1
                 ' Addresses must be non-negative and non-decreasing, and the sentinel bounds the
                 ' last one, so every split lies inside the SU data.
-                If LastAddr(n) < 0 Or LastAddr(n) > LastAddr(n + 1) Then
+                If PackAddr(n) < 0 Or PackAddr(n) > PackAddr(n + 1) Then
                     Throw New Exception("Invalid image pack address")
                 End If
             Next
             'Split and parse data packs
             stream.Seek(SU_Data_size + XL_Size, SeekOrigin.Begin)
             For n As Integer = 0 To PackCount - 1
-                ImagePacks(n) = New ImagePack(stream.Split(LastAddr(n) + XL_Size, LastAddr(n + 1) - LastAddr(n)))
+                ImagePacks(n) = New ImagePack(stream.Split(PackAddr(n) + XL_Size, PackAddr(n + 1) - PackAddr(n)))
             Next
         Catch
             ' A refused file is closed before the error goes on.
@@ -350,7 +349,7 @@ Public Class UCI
             Dim br As New BinaryReader(stream) 'BR stream
             Dim Length As Integer
             Dim Width, Height As Short, Depth, Size() As Integer 'Assign constants
-            Dim Total, Sz As Long
+            Dim Total, DecodeTime As Long
             Type = br.ReadInt32() 'Read the pack type
             Name = FromUTF8(br.ReadBytes(32)) 'Read the name of the image pack
             'Check pack family & serial number type numbers
@@ -403,7 +402,7 @@ Public Class UCI
                 stream.Split(stream.Position, Size(Total))
             ' This rewinds to the first header to read the fields skipped above.
             stream.Seek(-16 * Total, SeekOrigin.Current)
-            Sz = 0
+            DecodeTime = 0
             For n As Integer = 0 To Total - 1
                 'Verify header version
                 If br.ReadInt32() <> 0 Then 'Check Header Version
@@ -418,11 +417,11 @@ Public Class UCI
                 Dim sw As Date = Now()
                 Images(n) = New ImageContainer(ImageStream.Clone(Size(n), Size(n + 1) - Size(n)), _
                                                 Width, Height, Depth) 'Create a new ImageContainer
-                Sz += Now().Subtract(sw).TotalMilliseconds
+                DecodeTime += Now().Subtract(sw).TotalMilliseconds
 
             Next
             ImageStream.Close()
-            ParseTime = Sz
+            ParseTime = DecodeTime
             br.Close()
         End Sub
         Public Function Write() As Stream
